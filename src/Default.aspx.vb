@@ -11,7 +11,7 @@ Partial Public Class _Default
         If FileUpload1.HasFile Then
             If RadioButtonList1.SelectedValue = 0 Then
                 Dim fso As Object
-                fso = Server.CreateObject("Scripting.FileSystemObject")
+                fso = CreateObject("Scripting.FileSystemObject")
                 If fso.folderExists("C:\Uploads\" & fileName) = False Then
                     fso.createfolder("C:\Uploads\" & fileName)
                 End If
@@ -27,7 +27,7 @@ Partial Public Class _Default
                 Label1.Text = "File name: " _
                    & FileUpload1.PostedFile.FileName & "<br>" & _
                     "File Size: " _
-                   & FileUpload1.PostedFile.ContentLength & " kb<br>" & _
+                   & FileUpload1.PostedFile.ContentLength & " bytes<br>" & _
                     "Content type: " _
                    & FileUpload1.PostedFile.ContentType
                 Image1.ImageUrl = "http://localhost/Uploads/" & fileName & "/" & FileUpload1.FileName
