@@ -4,6 +4,9 @@ Imports System.Runtime.InteropServices
 Partial Public Class _Default
     Inherits System.Web.UI.Page
 
+    ' Files that the web server or Windows would run; none is stored where /Uploads serves it.
+    Private Shared ReadOnly ExecutableExtensions() As String = {".asa", ".asax", ".ascx", ".ashx", ".asmx", ".asp", ".aspx", ".axd", ".bat", ".cer", ".cgi", ".cmd", ".com", ".config", ".cshtml", ".dll", ".exe", ".js", ".msi", ".php", ".pl", ".ps1", ".py", ".scr", ".shtml", ".svc", ".vbhtml", ".vbs", ".wsf"}
+
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim fileName As String
         fileName = Format(Now(), "yyyyMMdd-HHmmss")
@@ -23,17 +26,20 @@ Partial Public Class _Default
                 End If
             End If
             Try
+                If Array.IndexOf(ExecutableExtensions, Path.GetExtension(FileUpload1.FileName.TrimEnd("."c, " "c)).ToLowerInvariant()) >= 0 Then
+                    Throw New InvalidOperationException("この種類のファイルはアップロードできません.")
+                End If
                 FileUpload1.SaveAs("C:\Uploads\" & fileName & "\" & FileUpload1.FileName)
                 Label1.Text = "File name: " _
-                   & FileUpload1.PostedFile.FileName & "<br>" & _
+                   & Server.HtmlEncode(FileUpload1.PostedFile.FileName) & "<br>" & _
                     "File Size: " _
                    & FileUpload1.PostedFile.ContentLength & " bytes<br>" & _
                     "Content type: " _
-                   & FileUpload1.PostedFile.ContentType
-                Image1.ImageUrl = "http://localhost/Uploads/" & fileName & "/" & FileUpload1.FileName
+                   & Server.HtmlEncode(FileUpload1.PostedFile.ContentType)
+                Image1.ImageUrl = "/Uploads/" & fileName & "/" & Uri.EscapeDataString(FileUpload1.FileName)
                 Image1.Visible = True
             Catch Ex As Exception
-                Label1.Text = "ERROR: " & Ex.Message.ToString()
+                Label1.Text = "ERROR: " & Server.HtmlEncode(Ex.Message.ToString())
                 Image1.Visible = False
             End Try
         Else

@@ -33,7 +33,17 @@ Public Class UploadTests
         Dim page = Await PostAsync(way, "way" & way & ".png", content)
         Assert.Contains($"<span id=""Label1"">File name: way{way}.png<br>File Size: 16 bytes<br>Content type: image/png</span>", page)
         Dim src = WebUtility.HtmlDecode(Regex.Match(page, "<img id=""Image1"" src=""([^""]+)""").Groups(1).Value)
-        Assert.Matches($"^http://localhost/Uploads/\d{{8}}-\d{{6}}/way{way}\.png$", src)
+        Assert.Matches($"^/Uploads/\d{{8}}-\d{{6}}/way{way}\.png$", src)
+        Assert.Equal(content, Await Client.GetByteArrayAsync(src))
+    End Function
+
+    <Fact>
+    Public Async Function UploadWithMarkupInTheNameShowsItAsTextAndEscapesItsAddress() As Task
+        Dim content = Guid.NewGuid().ToByteArray()
+        Dim page = Await PostAsync("1", "<i>#1.png", content)
+        Assert.Contains("File name: &lt;i&gt;#1.png<br>", page)
+        Dim src = WebUtility.HtmlDecode(Regex.Match(page, "<img id=""Image1"" src=""([^""]+)""").Groups(1).Value)
+        Assert.Matches("^/Uploads/\d{8}-\d{6}/%3Ci%3E%231\.png$", src)
         Assert.Equal(content, Await Client.GetByteArrayAsync(src))
     End Function
 
@@ -44,9 +54,12 @@ Public Class UploadTests
         Assert.DoesNotContain("id=""Image1""", page)
     End Function
 
-    <Fact>
-    Public Async Function FailedSaveShowsTheErrorAndNoImage() As Task
-        Dim page = Await PostAsync("1", New String("x"c, 300) & ".png", {1})
+    ' A name too long to save, and a script that the server would run.
+    <Theory>
+    <InlineData(300, ".png")>
+    <InlineData(1, ".Aspx")>
+    Public Async Function FailedSaveShowsTheErrorAndNoImage(length As Integer, extension As String) As Task
+        Dim page = Await PostAsync("1", New String("x"c, length) & extension, {1})
         Assert.Matches("<span id=""Label1"">ERROR: .+</span>", page)
         Assert.DoesNotContain("id=""Image1""", page)
     End Function
