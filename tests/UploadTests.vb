@@ -25,25 +25,17 @@ Public Class UploadTests
         Return Await response.Content.ReadAsStringAsync()
     End Function
 
+    ' Each way of making the folder, and a name with markup and a character that the address must escape.
     <Theory>
-    <InlineData("0")>
-    <InlineData("1")>
-    Public Async Function UploadSavesTheFileAndShowsIt(way As String) As Task
+    <InlineData("0", "way0.png", "way0.png", "way0.png")>
+    <InlineData("1", "way1.png", "way1.png", "way1.png")>
+    <InlineData("1", "<i>#1.png", "&lt;i&gt;#1.png", "%3Ci%3E%231.png")>
+    Public Async Function UploadSavesTheFileAndShowsIt(way As String, name As String, shown As String, escaped As String) As Task
         Dim content = Guid.NewGuid().ToByteArray()
-        Dim page = Await PostAsync(way, "way" & way & ".png", content)
-        Assert.Contains($"<span id=""Label1"">File name: way{way}.png<br>File Size: 16 bytes<br>Content type: image/png</span>", page)
+        Dim page = Await PostAsync(way, name, content)
+        Assert.Contains($"<span id=""Label1"">File name: {shown}<br>File Size: 16 bytes<br>Content type: image/png</span>", page)
         Dim src = WebUtility.HtmlDecode(Regex.Match(page, "<img id=""Image1"" src=""([^""]+)""").Groups(1).Value)
-        Assert.Matches($"^/Uploads/\d{{8}}-\d{{6}}/way{way}\.png$", src)
-        Assert.Equal(content, Await Client.GetByteArrayAsync(src))
-    End Function
-
-    <Fact>
-    Public Async Function UploadWithMarkupInTheNameShowsItAsTextAndEscapesItsAddress() As Task
-        Dim content = Guid.NewGuid().ToByteArray()
-        Dim page = Await PostAsync("1", "<i>#1.png", content)
-        Assert.Contains("File name: &lt;i&gt;#1.png<br>", page)
-        Dim src = WebUtility.HtmlDecode(Regex.Match(page, "<img id=""Image1"" src=""([^""]+)""").Groups(1).Value)
-        Assert.Matches("^/Uploads/\d{8}-\d{6}/%3Ci%3E%231\.png$", src)
+        Assert.Matches($"^/Uploads/\d{{8}}-\d{{6}}/{Regex.Escape(escaped)}$", src)
         Assert.Equal(content, Await Client.GetByteArrayAsync(src))
     End Function
 
