@@ -28,7 +28,6 @@ Public Class UploadTests
     ' Each way of making the folder, and a name with markup and a character that the address must escape.
     <Theory>
     <InlineData("0", "way0.png", "way0.png", "way0.png")>
-    <InlineData("1", "way1.png", "way1.png", "way1.png")>
     <InlineData("1", "<i>#1.png", "&lt;i&gt;#1.png", "%3Ci%3E%231.png")>
     Public Async Function UploadSavesTheFileAndShowsIt(way As String, name As String, shown As String, escaped As String) As Task
         Dim content = Guid.NewGuid().ToByteArray()
